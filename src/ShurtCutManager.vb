@@ -6,7 +6,7 @@ Public Class ShurtCutManager
     Public Shared Sub Create_Shortcut(Application As SetupManager.ApplicationType)
         ' Any other ApplicationType value creates no shortcut and shows no message.
         Select Case Application
-            Case SetupManager.ApplicationType.Games
+            Case SetupManager.ApplicationType.VirtualGames
                 SaveShortCut(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\VirtualGames.lnk", "VirtualGames", Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\VIRTUAL\VirtualGames")
             Case SetupManager.ApplicationType.Virtual_Monitor
                 SaveShortCut(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\Virtual_Monitor.lnk", "Virtual_Monitor", Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\VIRTUAL\Virtual_Monitor")
