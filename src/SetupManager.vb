@@ -47,32 +47,66 @@ Public Class SetupManager
     End Sub
 
 #Region "Steps"
+    ''' <summary>
+    ''' True when the skin site at url answers the skin info request with text.
+    ''' </summary>
     Public Function CeckSkinUrl(ByVal url As String) As Boolean
-        Return False
+        Dim data As New Dictionary(Of String, String) From {{"op", CInt(Http.OperationCode.RequestGsinfo).ToString}}
+        Return TypeOf New Http().SendAsPost("http://" & url & "/", data) Is String
     End Function
 
+    ''' <summary>
+    ''' The installed .NET Framework versions, as the subkey names of the NDP key (v3.5, v4.0, ...).
+    ''' </summary>
     Public Function GetFrameworkInstalled() As List(Of String)
-        Return New List(Of String)
+        Using ndp = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP")
+            If ndp Is Nothing Then Return New List(Of String)
+            Return ndp.GetSubKeyNames.ToList
+        End Using
     End Function
 
     Public Function Set_firewall_For_Broadcast() As Boolean
-        Return False
+        Return RunProgram("netsh", String.Format("advfirewall firewall add rule name=""{0}"" dir=in action=allow protocol=UDP program=""{1}\{0}\{0}.exe"" enable=yes", Application, defaultPath))
     End Function
 
     Public Function CompileSocket() As Boolean
-        Return False
+        Return CopyFile("VG_Socket.dll", defaultPath)
     End Function
 
     Public Function RegSck() As Boolean
-        Return False
+        Return RunProgram("regsvr32", "/s """ & defaultPath & "\VG_Socket.dll""")
     End Function
 
     Public Function CompileUpdate() As Boolean
-        Return False
+        Return CopyFile("VG_Updater.exe", defaultPath)
     End Function
 
     Public Function CompileApplication() As Boolean
-        Return False
+        Return CopyFile(Application.ToString & ".exe", defaultPath & "\" & Application.ToString)
+    End Function
+
+    ''' <summary>
+    ''' Copies a file that the installer carries beside its own exe into folder.
+    ''' </summary>
+    Private Function CopyFile(ByVal name As String, ByVal folder As String) As Boolean
+        Try
+            IO.Directory.CreateDirectory(folder)
+            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(SetupManager).Assembly.Location), name), folder & "\" & name, True)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Private Function RunProgram(ByVal program As String, ByVal arguments As String) As Boolean
+        Try
+            Using p = Process.Start(New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .CreateNoWindow = True})
+                p.WaitForExit()
+                Return p.ExitCode = 0
+            End Using
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 #End Region
 End Class
