@@ -34,12 +34,15 @@ Module Ui
 
     ''' <summary>
     ''' Runs f on the UI thread in that thread's own context, as a click would; the user there is the
-    ''' one that the program's start set.
+    ''' one that the program's start set. Fails when a dialog holds that thread.
     ''' </summary>
     Public Function Run(Of T)(f As Func(Of T)) As T
+        Dim pending As IAsyncResult
         Using ExecutionContext.SuppressFlow()
-            Return Form.Invoke(f)
+            pending = Form.BeginInvoke(f)
         End Using
+        If Not pending.AsyncWaitHandle.WaitOne(20000) Then Throw New TimeoutException("The UI thread does not answer.")
+        Return Form.EndInvoke(pending)
     End Function
 
     Public Sub Run(a As Action)
