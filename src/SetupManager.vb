@@ -33,6 +33,7 @@ Public Class SetupManager
         Return state
     End Function
 
+    ' Called for each text read; the wizard shows no loading progress.
     Private Function LanguageLoading(ByVal state As LanguageManager.States) As Integer
         Return state
     End Function
