@@ -35,7 +35,7 @@ Public Class Http
 
         Dim postData = String.Empty
         For Each d In _data
-            postData &= d.Key & "=" & d.Value & "&"
+            postData &= HttpUtility.UrlEncode(d.Key) & "=" & HttpUtility.UrlEncode(d.Value) & "&"
         Next
         ' This drops the trailing "&" left by the loop. At least one field is required: with none,
         ' Left gets a length of -1 and throws before the Try.
@@ -92,6 +92,11 @@ Public Class Http
             End If
         Catch ex As Exception
             Return WebexError.WEBEX_ERROR_CONTACTING_SERVER
+        Finally
+            If response IsNot Nothing Then
+                requestStream.Close()
+                response.Close()
+            End If
         End Try
     End Function
 End Class

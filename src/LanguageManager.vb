@@ -167,14 +167,16 @@ Public Class LanguageManager
                     Console.WriteLine(argEx.Message)
                     Console.WriteLine("States.ErrXMLDuplicateEntryFound on " & name)
                     ' With the sets cleared, getString falls back to returning the tag itself.
-                    LanguageManager._languageSets = Nothing
+                    LanguageManager._languageSets.Clear()
                     Exit Sub
                 Catch xmlEx As XmlException
                     Console.WriteLine(xmlEx.Message)
                     Console.WriteLine("States.ErrXMLCorrupted on file " & _xmlPrefix & code & ", tag " & name & " -- ")
                     bgW_LoadLanguages.ReportProgress(States.ErrXMLCorrupted)
-                    LanguageManager._languageSets = Nothing
+                    LanguageManager._languageSets.Clear()
                     Exit Sub
+                Finally
+                    reader.Close()
                 End Try
                 ' This replaces the Nothing placeholder added in DoWork, or adds the code when the
                 ' file came from embedded resources.
@@ -183,6 +185,7 @@ Public Class LanguageManager
             bgW_LoadLanguages.ReportProgress(States.StsLoadingFinished)
 
         Catch ex As Exception
+            bgW_LoadLanguages.ReportProgress(States.ErrUnknownError)
         End Try
     End Sub
 #End Region
@@ -207,17 +210,16 @@ Public Class LanguageManager
             Case FormatString.AllUpperCased
                 value = UCase(value)
             Case FormatString.EachUpperCased
-                value = LCase(value)
+                value = UppercaseFirstLetter(value)
                 For Each m As String In _marks
                     If value.Contains(m) Then
-                        Dim position = value.IndexOf(m)
-                        If position > value.Length Then
+                        Dim position = value.IndexOf(m) + m.Length
+                        If position >= value.Length Then
                             Exit For
                         End If
-                        value = value.Replace(value.Chars(position + 1), UCase(value.Chars(position + 1)))
+                        Mid(value, position + 1, 1) = UCase(value.Chars(position))
                     End If
                 Next
-                value = UppercaseFirstLetter(value)
             Case FormatString.FirstUpperCased
                 value = UppercaseFirstLetter(value)
         End Select

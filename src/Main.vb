@@ -135,12 +135,12 @@ Public Class Main
     End Sub
 
     Private Sub btn_skincheck_Click(sender As System.Object, e As System.EventArgs) Handles btn_skincheck.Click
-        Wk_skinCheck.RunWorkerAsync()
+        If Not Wk_skinCheck.IsBusy Then Wk_skinCheck.RunWorkerAsync()
     End Sub
 
 #Region "1"
     Private Sub Wk_skinCheck_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles Wk_skinCheck.DoWork
-        Dim url = LCase(txtUrl.Text).Replace("\", "/").Replace("http://", "").Replace("www.", "")
+        Dim url = LCase(Invoke(Function() txtUrl.Text)).Replace("\", "/").Replace("http://", "").Replace("www.", "")
         Dim part() As String = url.Split("."c)
 
         If part.Count = 2 Then
@@ -175,23 +175,23 @@ Public Class Main
         Thread.Sleep(1500)
         Dim FrameworkList As List(Of String) = SetupManager.Instance.GetFrameworkInstalled
         If FrameworkList.Contains("v3.5") Then
-            lbl_net35.ImageIndex = 0
+            Invoke(Sub() lbl_net35.ImageIndex = 0)
         Else
-            lbl_net35.ImageIndex = 1
+            Invoke(Sub() lbl_net35.ImageIndex = 1)
             msg = LanguageManager.getString("err_net35", LanguageManager.FormatString.NoAlteration)
             e.Result = "Error"
         End If
         If FrameworkList.Contains("v4.0") Then
-            lbl_net45.ImageIndex = 0
+            Invoke(Sub() lbl_net45.ImageIndex = 0)
         Else
-            lbl_net45.ImageIndex = 1
+            Invoke(Sub() lbl_net45.ImageIndex = 1)
             msg = LanguageManager.getString("err_net40", LanguageManager.FormatString.NoAlteration)
             e.Result = "Error"
         End If
         If My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator) Then
-            lbl_administrator.ImageIndex = 0
+            Invoke(Sub() lbl_administrator.ImageIndex = 0)
         Else
-            lbl_administrator.ImageIndex = 1
+            Invoke(Sub() lbl_administrator.ImageIndex = 1)
             msg = LanguageManager.getString("err_admin", LanguageManager.FormatString.NoAlteration)
             e.Result = "Error"
         End If
@@ -209,9 +209,9 @@ Public Class Main
     Private Sub Wk_BrodcastFirewall_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles Wk_BrodcastFirewall.DoWork
         Thread.Sleep(4000)
         If SetupManager.Instance.Set_firewall_For_Broadcast Then
-            lbl_wfirewall.ImageIndex = 0
+            Invoke(Sub() lbl_wfirewall.ImageIndex = 0)
         Else
-            lbl_wfirewall.ImageIndex = 1
+            Invoke(Sub() lbl_wfirewall.ImageIndex = 1)
             msg = LanguageManager.getString("err_generic", LanguageManager.FormatString.NoAlteration)
             e.Result = "Error"
         End If
@@ -244,6 +244,8 @@ Public Class Main
 
                 Exit While
             Catch ex As Exception
+                count += 1
+                Thread.Sleep(20000)
                 Continue While
             End Try
         End While

@@ -7,6 +7,7 @@ Public Class LanguageManagerTests
         Assert.Equal("Click next to continue", LanguageManager.getString("next_tab", LanguageManager.FormatString.FirstUpperCased))
         Assert.Equal("CLICK NEXT TO CONTINUE", LanguageManager.getString("next_tab", LanguageManager.FormatString.AllUpperCased))
         Assert.Equal("click next to continue", LanguageManager.getString("next_tab", LanguageManager.FormatString.AllLowerCased))
+        Assert.Equal("Wow. Wow (Wow", LanguageManager.getString("wow. wow (wow", LanguageManager.FormatString.EachUpperCased))
         Assert.Equal("a" & vbNewLine & "b" & vbTab & "c", LanguageManager.getString("a/nb/tc"))
         Assert.Equal("Exit Next ", LanguageManager.getStrings({"btn_close", "btn_next", vbNewLine}))
     End Sub

@@ -42,6 +42,8 @@ Public Class SkinTests
         Dim data As New Dictionary(Of String, String) From {{"op", "2008"}}
         Try
             Assert.Equal("skin localhost op 2008", New Http().SendAsPost("http://localhost:" & port & "/", data))
+            data("op") = "20+08 &x=1"
+            Assert.Equal("skin localhost op 20+08 &x=1", New Http().SendAsPost("http://localhost:" & port & "/", data))
             Assert.Equal(Http.WebexError.WEBEX_REQUEST_TIME_OUT, New Http().SendAsPost("http://localhost:" & port & "/other", data))
         Finally
             site.Kill()
@@ -56,6 +58,7 @@ Public Class SkinTests
         GoToStep(1)
         Run(Sub()
                 form.txtUrl.Text = "http://www.myskin"
+                form.btn_skincheck.PerformClick()
                 form.btn_skincheck.PerformClick()
             End Sub)
         WaitUntil(Function() form.lbl_status.Text = LanguageManager.getString("skin_error"))

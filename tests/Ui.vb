@@ -16,6 +16,8 @@ Module Ui
     Public ReadOnly Property Form As Main
         Get
             If _form Is Nothing Then
+                ' Controls touched off their UI thread throw, as under a debugger.
+                Control.CheckForIllegalCrossThreadCalls = True
                 Dim uiThread As New Thread(Sub() Call New My.MyApplication().Run({}))
                 uiThread.SetApartmentState(ApartmentState.STA)
                 uiThread.IsBackground = True
