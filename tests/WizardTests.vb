@@ -128,13 +128,16 @@ Public Class WizardTests
             GoToStep(5)
             WaitUntil(Function() form.lbl_status.Text = LanguageManager.getString("compile_sck"))
             Assert.Equal(Color.Firebrick, Run(Function() form.lbl_status.ForeColor))
-            ' The message box holds the UI thread until it is closed.
+            ' The message box holds the UI thread until it is closed; disposed here, its finalizer
+            ' would touch the main form off the UI thread.
+            Dim box As Form = Nothing
             WaitUntil(Function()
-                          Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) TypeOf f IsNot Main)
+                          box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) TypeOf f IsNot Main)
                           If box IsNot Nothing Then box.Close()
                           Return box IsNot Nothing
                       End Function)
             WaitUntil(Function() form.lbl_copyfiles.ImageIndex = 1)
+            Run(Sub() box.Dispose())
         Finally
             File.Move(socket & ".away", socket)
         End Try
