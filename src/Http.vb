@@ -31,7 +31,7 @@ Public Class Http
         Dim requestStream As Stream = Nothing
 
         Dim responseString As String = String.Empty
-        Dim requestSendt As Boolean = False
+        Dim requestSent As Boolean = False
 
         Dim postData = String.Empty
         For Each d In _data
@@ -58,7 +58,7 @@ Public Class Http
             requestStream.Write(byteArray, 0, byteArray.Length)
             ' This marks that the body was written. The catch uses it to tell a failure before
             ' sending from one after sending.
-            requestSendt = True
+            requestSent = True
 
             response = CType(request.GetResponse(), HttpWebResponse)
 
@@ -85,7 +85,7 @@ Public Class Http
         Catch webEx As WebException
             ' Every WebException after the body was written, including an HTTP error status, is
             ' returned as the time-out code.
-            If requestSendt Then
+            If requestSent Then
                 Return WebexError.WEBEX_REQUEST_TIME_OUT
             Else
                 Return WebexError.WEBEX_CONNECTION_DOWN

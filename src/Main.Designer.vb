@@ -43,7 +43,7 @@ Partial Class Main
         Me.Label1 = New System.Windows.Forms.Label()
         Me.VM = New System.Windows.Forms.RadioButton()
         Me.VG = New System.Windows.Forms.RadioButton()
-        Me.Tp_Brodcast = New Dotnetrix.Controls.TabPageEX()
+        Me.Tp_Broadcast = New Dotnetrix.Controls.TabPageEX()
         Me.lbl_wfirewall = New System.Windows.Forms.Label()
         Me.Tp_CopyFiles = New Dotnetrix.Controls.TabPageEX()
         Me.lbl_copyfiles = New System.Windows.Forms.Label()
@@ -60,7 +60,7 @@ Partial Class Main
         Me.Tp_language.SuspendLayout()
         Me.Tp_framework.SuspendLayout()
         Me.Tp_ApplicationSelect.SuspendLayout()
-        Me.Tp_Brodcast.SuspendLayout()
+        Me.Tp_Broadcast.SuspendLayout()
         Me.Tp_CopyFiles.SuspendLayout()
         Me.TabPageEX1.SuspendLayout()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -94,7 +94,7 @@ Partial Class Main
         Me.TC.Controls.Add(Me.TabPageEX2)
         Me.TC.Controls.Add(Me.Tp_framework)
         Me.TC.Controls.Add(Me.Tp_ApplicationSelect)
-        Me.TC.Controls.Add(Me.Tp_Brodcast)
+        Me.TC.Controls.Add(Me.Tp_Broadcast)
         Me.TC.Controls.Add(Me.Tp_CopyFiles)
         Me.TC.Controls.Add(Me.TabPageEX1)
         Me.TC.Location = New System.Drawing.Point(3, -8)
@@ -299,14 +299,14 @@ Partial Class Main
         Me.VG.TextImageRelation = System.Windows.Forms.TextImageRelation.TextBeforeImage
         Me.VG.UseVisualStyleBackColor = True
         '
-        'Tp_Brodcast
+        'Tp_Broadcast
         '
-        Me.Tp_Brodcast.Controls.Add(Me.lbl_wfirewall)
-        Me.Tp_Brodcast.Location = New System.Drawing.Point(4, 25)
-        Me.Tp_Brodcast.Name = "Tp_Brodcast"
-        Me.Tp_Brodcast.Size = New System.Drawing.Size(459, 215)
-        Me.Tp_Brodcast.TabIndex = 2
-        Me.Tp_Brodcast.Text = "Brodcast"
+        Me.Tp_Broadcast.Controls.Add(Me.lbl_wfirewall)
+        Me.Tp_Broadcast.Location = New System.Drawing.Point(4, 25)
+        Me.Tp_Broadcast.Name = "Tp_Broadcast"
+        Me.Tp_Broadcast.Size = New System.Drawing.Size(459, 215)
+        Me.Tp_Broadcast.TabIndex = 2
+        Me.Tp_Broadcast.Text = "Brodcast"
         '
         'lbl_wfirewall
         '
@@ -462,7 +462,7 @@ Partial Class Main
         Me.Tp_framework.ResumeLayout(False)
         Me.Tp_ApplicationSelect.ResumeLayout(False)
         Me.Tp_ApplicationSelect.PerformLayout()
-        Me.Tp_Brodcast.ResumeLayout(False)
+        Me.Tp_Broadcast.ResumeLayout(False)
         Me.Tp_CopyFiles.ResumeLayout(False)
         Me.TabPageEX1.ResumeLayout(False)
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
@@ -483,7 +483,7 @@ Partial Class Main
     Friend WithEvents lbl_administrator As System.Windows.Forms.Label
     Friend WithEvents lbl_net45 As System.Windows.Forms.Label
     Friend WithEvents lbl_net35 As System.Windows.Forms.Label
-    Friend WithEvents Tp_Brodcast As Dotnetrix.Controls.TabPageEX
+    Friend WithEvents Tp_Broadcast As Dotnetrix.Controls.TabPageEX
     Friend WithEvents Tp_ApplicationSelect As Dotnetrix.Controls.TabPageEX
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label

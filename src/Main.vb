@@ -6,7 +6,7 @@ Imports System.Text
 
 Public Class Main
 
-    Private Lagisloaded As Boolean = False
+    Private LangIsLoaded As Boolean = False
     Private msg As String = String.Empty
     ''' <summary>
     ''' The values match the TC page indices in designer order: language, skin, framework, app
@@ -24,7 +24,7 @@ Public Class Main
     End Enum
 
     Private WithEvents Wk_framework As New BackgroundWorker
-    Private WithEvents Wk_BrodcastFirewall As New BackgroundWorker
+    Private WithEvents Wk_BroadcastFirewall As New BackgroundWorker
     Private WithEvents Wk_Registration As New BackgroundWorker
     Private WithEvents Wk_CopyFiles As New BackgroundWorker
     Private WithEvents Wk_Devices As New BackgroundWorker
@@ -72,7 +72,7 @@ Public Class Main
 
     End Sub
     Private Sub langLoaded()
-        Lagisloaded = True
+        LangIsLoaded = True
     End Sub
 
     Private Sub NextStep(ByVal st As Integer)
@@ -97,9 +97,9 @@ Public Class Main
             Case 2 'framework
                 lbl_info.Text = LanguageManager.getString("msg_netframework", LanguageManager.FormatString.NoAlteration)
                 Wk_framework.RunWorkerAsync()
-            Case 4 'Brodcast
+            Case 4 'Broadcast
                 lbl_info.Text = LanguageManager.getString("msg_firewall", LanguageManager.FormatString.NoAlteration)
-                Wk_BrodcastFirewall.RunWorkerAsync()
+                Wk_BroadcastFirewall.RunWorkerAsync()
             Case 3  'app select
                 lbl_info.Text = LanguageManager.getString("msg_register", LanguageManager.FormatString.NoAlteration)
                 ' Nothing in this form enables Exit again, so from app selection onward the form
@@ -120,7 +120,7 @@ Public Class Main
     Private Sub Lang_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles lang_en.CheckedChanged, lang_it.CheckedChanged, lang_ro.CheckedChanged, lang_es.CheckedChanged
         ' Changes are ignored until langLoaded fires, so the designer setting lang_en as checked
         ' does not change the language. Tag holds the language code.
-        If Lagisloaded AndAlso sender.Checked Then
+        If LangIsLoaded AndAlso sender.Checked Then
             LanguageManager.SelectedLanguage = sender.tag
         End If
     End Sub
@@ -146,7 +146,7 @@ Public Class Main
         If part.Count = 2 Then
             ' A Nothing result means success. Any string result is a language key that the
             ' completed handler shows in red.
-            If Not SetupManager.Instance.CeckSkinUrl(LCase(url)) Then e.Result = "skin_error" : Exit Sub
+            If Not SetupManager.Instance.CheckSkinUrl(LCase(url)) Then e.Result = "skin_error" : Exit Sub
         Else
             e.Result = "skin_error"
         End If
@@ -206,7 +206,7 @@ Public Class Main
 
 #Region "3"
 
-    Private Sub Wk_BrodcastFirewall_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles Wk_BrodcastFirewall.DoWork
+    Private Sub Wk_BroadcastFirewall_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles Wk_BroadcastFirewall.DoWork
         Thread.Sleep(4000)
         If SetupManager.Instance.Set_firewall_For_Broadcast Then
             Invoke(Sub() lbl_wfirewall.ImageIndex = 0)
@@ -216,7 +216,7 @@ Public Class Main
             e.Result = "Error"
         End If
     End Sub
-    Private Sub Wk_BrodcastFirewall_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Wk_BrodcastFirewall.RunWorkerCompleted
+    Private Sub Wk_BroadcastFirewall_RunWorkerCompleted(sender As System.Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Wk_BroadcastFirewall.RunWorkerCompleted
         If e.Result Is Nothing Then
             lbl_status.Text = msg
             Btn_next.Enabled = True
@@ -287,7 +287,7 @@ Public Class Main
         If Not SetupManager.Instance.CompileUpdate Then e.Result = "compile_updater" : Exit Sub
         If Not SetupManager.Instance.CompileApplication Then e.Result = "err_generic" : Exit Sub
 
-        ShurtCutManager.Create_Shortcut(SetupManager.Instance.Application)
+        ShortcutManager.Create_Shortcut(SetupManager.Instance.Application)
 
     End Sub
 

@@ -51,7 +51,7 @@ Public Class SetupManager
     ''' <summary>
     ''' True when the skin site at url answers the skin info request with text.
     ''' </summary>
-    Public Function CeckSkinUrl(ByVal url As String) As Boolean
+    Public Function CheckSkinUrl(ByVal url As String) As Boolean
         Dim data As New Dictionary(Of String, String) From {{"op", CInt(Http.OperationCode.RequestGsinfo).ToString}}
         Return TypeOf New Http().SendAsPost("http://" & url & "/", data) Is String
     End Function

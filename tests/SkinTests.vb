@@ -23,16 +23,16 @@ Public Class SkinTests
     End Function
 
     <Fact>
-    Public Sub CeckSkinUrl_IsTrueOnlyWhenTheSiteAnswers()
+    Public Sub CheckSkinUrl_IsTrueOnlyWhenTheSiteAnswers()
         Dim port As Integer
         Dim site = StartSite(port)
         Try
-            Assert.True(SetupManager.Instance.CeckSkinUrl("localhost:" & port))
+            Assert.True(SetupManager.Instance.CheckSkinUrl("localhost:" & port))
         Finally
             site.Kill()
             site.WaitForExit()
         End Try
-        Assert.False(SetupManager.Instance.CeckSkinUrl("localhost:" & port))
+        Assert.False(SetupManager.Instance.CheckSkinUrl("localhost:" & port))
     End Sub
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports IWshRuntimeLibrary
 
-Public Class ShurtCutManager
+Public Class ShortcutManager
     Private Shared MyShortcut As IWshShortcut
     Private Shared WshShell As New WshShell
     Public Shared Sub Create_Shortcut(Application As SetupManager.ApplicationType)
