@@ -155,8 +155,7 @@ Public Class LanguageManager
                             Case XmlNodeType.EndElement
                                 If reader.Name = name Then
                                     dictionary.Add(name, value)
-                                    ' A progress value of 1 is StsLoadingInProgress.
-                                    bgW_LoadLanguages.ReportProgress(1)
+                                    bgW_LoadLanguages.ReportProgress(States.StsLoadingInProgress)
                                     name = String.Empty
                                     value = String.Empty
                                 End If

@@ -89,29 +89,29 @@ Public Class Main
         msg = LanguageManager.getString("next_tab", LanguageManager.FormatString.NoAlteration)
 
         Select Case st
-            Case 0 'lang
+            Case Install.selectlang
                 lbl_info.Text = LanguageManager.getString("Install_info", LanguageManager.FormatString.NoAlteration)
                 Btn_next.Enabled = True
-            Case 1 'skincheck
+            Case Install.skincheck
                 lbl_info.Text = LanguageManager.getString("msg_skin", LanguageManager.FormatString.NoAlteration)
-            Case 2 'framework
+            Case Install.checkframework
                 lbl_info.Text = LanguageManager.getString("msg_netframework", LanguageManager.FormatString.NoAlteration)
                 Wk_framework.RunWorkerAsync()
-            Case 4 'Broadcast
+            Case Install.powerUpdate
                 lbl_info.Text = LanguageManager.getString("msg_firewall", LanguageManager.FormatString.NoAlteration)
                 Wk_BroadcastFirewall.RunWorkerAsync()
-            Case 3  'app select
+            Case Install.selectApp
                 lbl_info.Text = LanguageManager.getString("msg_register", LanguageManager.FormatString.NoAlteration)
                 ' Nothing in this form enables Exit again, so from app selection onward the form
                 ' closes only through the finish step.
                 Btn_exit.Enabled = False
-            Case 5 ' copy files
+            Case Install.copyFiles
                 lbl_info.Text = LanguageManager.getString("msg_install", LanguageManager.FormatString.NoAlteration)
                 Wk_CopyFiles.RunWorkerAsync()
-            Case 6 'finish
+            Case Install.finish
                 lbl_info.Text = LanguageManager.getString("msg_completed", LanguageManager.FormatString.NoAlteration)
                 Btn_next.Enabled = True
-            Case 7 'run updater
+            Case Install.RunUpdater
                 Me.Close()
         End Select
 
@@ -315,7 +315,7 @@ Public Class Main
 
         ' Only the path past the finish page reaches step 7, so closing at any earlier step does
         ' not start the updater.
-        If SetupManager.Instance.installStep = 7 Then
+        If SetupManager.Instance.installStep = Install.RunUpdater Then
             Shell(SetupManager.Instance.defaultPath & "\VG_Updater.exe", AppWinStyle.MinimizedFocus)
         End If
 
