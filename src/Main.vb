@@ -138,7 +138,7 @@ Public Class Main
         If Not Wk_skinCheck.IsBusy Then Wk_skinCheck.RunWorkerAsync()
     End Sub
 
-#Region "1"
+#Region "Skin check"
     Private Sub Wk_skinCheck_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles Wk_skinCheck.DoWork
         Dim url = LCase(Invoke(Function() txtUrl.Text)).Replace("\", "/").Replace("http://", "").Replace("www.", "")
         Dim part() As String = url.Split("."c)
@@ -166,7 +166,7 @@ Public Class Main
     End Sub
 #End Region
 
-#Region "2"
+#Region "Prerequisites"
     ''' <summary>
     ''' All three checks always run, so every icon gets updated. Each failure overwrites msg, but
     ''' msg is shown only when no check failed.
@@ -204,7 +204,7 @@ Public Class Main
     End Sub
 #End Region
 
-#Region "3"
+#Region "Firewall for broadcast"
 
     Private Sub Wk_BroadcastFirewall_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles Wk_BroadcastFirewall.DoWork
         Thread.Sleep(4000)
@@ -225,7 +225,7 @@ Public Class Main
 
 #End Region
 
-#Region "4"
+#Region "Internet"
     Private Sub Bw_internet_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles Bw_internet.DoWork
         Dim count = 0
         While True
@@ -269,7 +269,7 @@ Public Class Main
     End Sub
 #End Region
 
-#Region "5"
+#Region "Copy files"
 
     ''' <summary>
     ''' The steps run in a fixed order and the first failure stops the rest. The socket is compiled
