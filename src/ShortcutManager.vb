@@ -22,7 +22,7 @@ Public Class ShortcutManager
             MyShortcut.Save()
         Catch ex As Exception
             ' Failures only show a message; the caller is not told that no shortcut was made.
-            MsgBox("Shortcut error " + vbNewLine + ex.Message.ToString)
+            MsgBox("Shortcut error " + vbNewLine + ex.Message)
         End Try
     End Sub
 
